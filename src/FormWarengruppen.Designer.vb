@@ -58,6 +58,7 @@ Partial Class FormWarengruppen
         '
         Me.dgvWarengruppen.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgvWarengruppen.AllowUserToAddRows = False
         Me.dgvWarengruppen.AutoGenerateColumns = False
         Me.dgvWarengruppen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvWarengruppen.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IDDataGridViewTextBoxColumn, Me.ArtKatNr, Me.ArtKatNrDataGridViewTextBoxColumn, Me.KTODataGridViewTextBoxColumn, Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn})
@@ -122,6 +123,7 @@ Partial Class FormWarengruppen
         '
         'dgvZuordnung
         '
+        Me.dgvZuordnung.AllowUserToAddRows = False
         Me.dgvZuordnung.AutoGenerateColumns = False
         Me.dgvZuordnung.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvZuordnung.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IDDataGridViewTextBoxColumn1, Me.ZuordnungDataGridViewTextBoxColumn, Me.KTODataGridViewTextBoxColumn1, Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn1})

@@ -16,7 +16,7 @@ Module ModuleMails
             ' targetName is appended to the URL unescaped. True shows a progress dialog, and
             ' 5000 is the connection timeout in milliseconds.
             My.Computer.Network.UploadFile(zipPath,
-                   "ftp://www.vendor.example/steuerberater/" & targetName, "<FTP_USER>", "<FTP_PASSWORD>", True, 5000)
+                   VarValue_Default("Steuerberater_FTP_URL", "ftp://www.vendor.example/steuerberater/") & targetName, "<FTP_USER>", "<FTP_PASSWORD>", True, 5000)
             ' Reached only after UploadFile returned, so a failed upload leaves the previous
             ' path stored.
             SetVarValue("Steuerberater_Upload_File", zipPath)
@@ -198,7 +198,7 @@ Module ModuleMails
             basicBinding.Security.Mode = System.ServiceModel.BasicHttpSecurityMode.Transport
         End If
         ' Overrides whatever address the configuration holds.
-        test.Endpoint.Address = New System.ServiceModel.EndpointAddress("https://www.vendor.example/ServiceSMS/ServiceSMS.svc")
+        test.Endpoint.Address = New System.ServiceModel.EndpointAddress(VarValue_Default("ServiceSMS_URL", "https://www.vendor.example/ServiceSMS/ServiceSMS.svc"))
         ' The service receives its API key in DebugText. When SMS_API_KEY is unset, the
         ' default text is sent in its place.
         nachricht.DebugText = VarValue_Default("SMS_API_KEY", "Sie brauchen einen SMS Key. Anfrage: info@vendor.example")
