@@ -65,10 +65,8 @@ Namespace dsWarengruppenTableAdapters
             Me.selectSql = selectSql
         End Sub
 
-        Protected Function NewAdapter() As MySqlDataAdapter
-            Dim adapter As New MySqlDataAdapter(selectSql, My.Settings.intrasell_daten_2ConnectionString)
-            Dim builder As New MySqlCommandBuilder(adapter)
-            Return adapter
+        Private Function NewAdapter() As MySqlDataAdapter
+            Return New MySqlDataAdapter(selectSql, My.Settings.intrasell_daten_2ConnectionString)
         End Function
 
         Public Function Fill(dataTable As DataTable) As Integer
@@ -77,7 +75,10 @@ Namespace dsWarengruppenTableAdapters
         End Function
 
         Public Function Update(dataSet As dsWarengruppen) As Integer
-            Return NewAdapter().Update(dataSet, tableName)
+            Dim adapter = NewAdapter()
+            ' The builder gives the adapter the INSERT, UPDATE and DELETE of its SELECT.
+            Dim builder As New MySqlCommandBuilder(adapter)
+            Return adapter.Update(dataSet, tableName)
         End Function
     End Class
 

@@ -27,7 +27,7 @@ Public Class ModuleMailsTests
         Dim mails = Directory.GetFiles(Outbox).Except(before).OrderBy(Function(f) f).Select(AddressOf File.ReadAllText).ToArray()
         Assert.Equal(2, mails.Length)
         Dim header = "From: firma@example.com" & vbCrLf & "To: "
-        Assert.Equal(header & "stb@example.com" & vbCrLf, mails(0).Substring(0, header.Length + 17))
+        Assert.StartsWith(header & "stb@example.com" & vbCrLf, mails(0))
         Assert.Equal(mails(0).Replace(header & "stb@", header & "firma@"), mails(1))
         Return mails(0)
     End Function
