@@ -107,7 +107,7 @@ Public Class FormWarengruppen
                 End If
             Next
         Catch ex As Exception
-
+            HandleAppError(ex, Nothing, False)
         End Try
 
     End Sub

@@ -6,7 +6,7 @@ Module ModuleMails
 
         If IO.File.Exists(zipPath) Then
 
-            My.Computer.Network.UploadFile(zipPath, "ftp://www.talsavik.example/steuerberater/" & targetName, "FTP_USER", "FTP_PASSWORD", True, 5000)
+            My.Computer.Network.UploadFile(zipPath, "ftp://www.talsavik.example/steuerberater/" & targetName, VarValue_Default("Steuerberater_FTP_User", "FTP_USER"), VarValue_Default("Steuerberater_FTP_Password", "FTP_PASSWORD"), True, 5000)
             SetVarValue("Steuerberater_Upload_File", zipPath)
 
             Return True
@@ -45,10 +45,10 @@ Module ModuleMails
         Nachricht.Nachricht &= vbNewLine & "<br>Kassensysteme mit Schnittstelle für den Steuerberater - Informationen auf http://TALSAVIK.EXAMPLE oder 0123/4567890"
         Nachricht.Nachricht &= "</html>"
 
-        SendSync(Nachricht)
+        Dim SteuerberaterOK = SendSync(Nachricht)
 
         Nachricht.EmailAdresseEmpfaenger = VarValue("Firma_Email")
-        Return SendSync(Nachricht)
+        Return SendSync(Nachricht) AndAlso SteuerberaterOK
 
 
     End Function
@@ -97,10 +97,10 @@ Module ModuleMails
         Nachricht.Nachricht &= vbNewLine
         Nachricht.Nachricht &= vbNewLine & "Diese Email wurde mit IntraSell.net erstellt."
         Nachricht.Nachricht &= vbNewLine & "Kassensysteme mit Schnittstelle für den Steuerberater - Informationen auf http://TALSAVIK.EXAMPLE oder 0123/4567890"
-        SendSync(Nachricht)
+        Dim SteuerberaterOK = SendSync(Nachricht)
 
         Nachricht.EmailAdresseEmpfaenger = VarValue("Firma_Email")
-        Return SendSync(Nachricht)
+        Return SendSync(Nachricht) AndAlso SteuerberaterOK
     End Function
 
 
@@ -135,10 +135,10 @@ Module ModuleMails
         Nachricht.Nachricht &= vbNewLine
         Nachricht.Nachricht &= vbNewLine & "Diese Email wurde mit IntraSell.net erstellt."
         Nachricht.Nachricht &= vbNewLine & "Kassensysteme mit Schnittstelle für den Steuerberater - Informationen auf http://TALSAVIK.EXAMPLE oder 0123/4567890"
-        SendSync(Nachricht)
+        Dim SteuerberaterOK = SendSync(Nachricht)
 
         Nachricht.EmailAdresseEmpfaenger = VarValue("Firma_Email")
-        Return SendSync(Nachricht)
+        Return SendSync(Nachricht) AndAlso SteuerberaterOK
     End Function
 
 
@@ -150,7 +150,13 @@ Module ModuleMails
 
         nachricht.DebugText = VarValue_Default("SMS_API_KEY", "Sie brauchen einen SMS Key. Anfrage: info@talsavik.example")
 
-        Dim Ergebnis = Service.Send(nachricht)
-        Return Ergebnis.SendEmailOK
+        Try
+            Dim Ergebnis = Service.Send(nachricht)
+            Service.Close()
+            Return Ergebnis.SendEmailOK
+        Catch
+            Service.Abort()
+            Throw
+        End Try
     End Function
 End Module

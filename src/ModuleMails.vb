@@ -16,7 +16,8 @@ Module ModuleMails
             ' targetName is appended to the URL unescaped. True shows a progress dialog, and
             ' 5000 is the connection timeout in milliseconds.
             My.Computer.Network.UploadFile(zipPath,
-                   VarValue_Default("Steuerberater_FTP_URL", "ftp://www.vendor.example/steuerberater/") & targetName, "<FTP_USER>", "<FTP_PASSWORD>", True, 5000)
+                   VarValue_Default("Steuerberater_FTP_URL", "ftp://www.vendor.example/steuerberater/") & targetName,
+                   VarValue_Default("Steuerberater_FTP_User", "<FTP_USER>"), VarValue_Default("Steuerberater_FTP_Password", "<FTP_PASSWORD>"), True, 5000)
             ' Reached only after UploadFile returned, so a failed upload leaves the previous
             ' path stored.
             SetVarValue("Steuerberater_Upload_File", zipPath)
@@ -56,13 +57,12 @@ Module ModuleMails
         nachb.Nachricht &= vbNewLine & "<br>Diese Email wurde mit Kassensystem IntraSell.net erstellt."
         nachb.Nachricht &= vbNewLine & "<br>Kassensysteme mit Schnittstelle für den Steuerberater - Informationen auf https://VENDOR.EXAMPLE oder 0660/1234567"
         nachb.Nachricht &= "</html>"
-        ' Only the second call's result is returned, so True means the copy to Firma_Email was
-        ' accepted.
-        SendSync(nachb)
+        ' The copy to Firma_Email is sent either way; True means both mails were accepted.
+        Dim steuerberaterOK = SendSync(nachb)
         ' The same object is reused with only the recipient changed, so the copy has an
         ' identical subject and body.
         nachb.EmailAdresseEmpfaenger = VarValue("Firma_Email")
-        Return SendSync(nachb)
+        Return SendSync(nachb) AndAlso steuerberaterOK
     End Function
 
     ''' <summary>
@@ -111,10 +111,10 @@ Module ModuleMails
         nachb.Nachricht &= vbNewLine & "Diese Email wurde mit IntraSell.net erstellt."
         nachb.Nachricht &= vbNewLine & "Kassensysteme mit Schnittstelle für den Steuerberater - Informationen auf https://VENDOR.EXAMPLE oder 0660/1234567"
 
-        ' As in EmailSenden, only the copy's result becomes the return value.
-        SendSync(nachb)
+        ' As in EmailSenden, True only when both mails were accepted.
+        Dim steuerberaterOK = SendSync(nachb)
         nachb.EmailAdresseEmpfaenger = VarValue("Firma_Email")
-        Return SendSync(nachb)
+        Return SendSync(nachb) AndAlso steuerberaterOK
     End Function
 
     ''' <summary>
@@ -151,9 +151,9 @@ Module ModuleMails
         nachb.Nachricht &= vbNewLine & "Diese Email wurde mit IntraSell.net erstellt."
         nachb.Nachricht &= vbNewLine & "Kassensysteme mit Schnittstelle für den Steuerberater - Informationen auf https://VENDOR.EXAMPLE oder 0660/1234567"
 
-        SendSync(nachb)
+        Dim steuerberaterOK = SendSync(nachb)
         nachb.EmailAdresseEmpfaenger = VarValue("Firma_Email")
-        Return SendSync(nachb)
+        Return SendSync(nachb) AndAlso steuerberaterOK
     End Function
 
 
@@ -181,13 +181,13 @@ Module ModuleMails
         nachb.Nachricht &= vbNewLine & "Diese Email wurde mit IntraSell.net erstellt."
         nachb.Nachricht &= vbNewLine & "Kassensysteme mit Schnittstelle für den Steuerberater - Informationen auf https://VENDOR.EXAMPLE oder 0660/1234567"
 
-        SendSync(nachb)
+        Dim steuerberaterOK = SendSync(nachb)
         nachb.EmailAdresseEmpfaenger = VarValue("Firma_Email")
-        Return SendSync(nachb)
+        Return SendSync(nachb) AndAlso steuerberaterOK
     End Function
 
     ''' <summary>
-    ''' Creates a new client for every call, so each mail opens its own channel.
+    ''' Creates a new client for every call, so each mail opens its own channel, and closes it.
     ''' </summary>
     Public Function SendSync(ByVal nachricht As ServiceSMS.KundenNotifizierung) As Boolean
         Dim test As New ServiceSMS.ServiceSMSClient
@@ -202,8 +202,14 @@ Module ModuleMails
         ' The service receives its API key in DebugText. When SMS_API_KEY is unset, the
         ' default text is sent in its place.
         nachricht.DebugText = VarValue_Default("SMS_API_KEY", "Sie brauchen einen SMS Key. Anfrage: info@vendor.example")
-        ' Exceptions from the service call propagate to the caller.
-        Dim ret = test.Send(nachricht)
-        Return ret.SendEmailOK
+        ' Exceptions from the service call propagate to the caller, after the channel is aborted.
+        Try
+            Dim ret = test.Send(nachricht)
+            test.Close()
+            Return ret.SendEmailOK
+        Catch
+            test.Abort()
+            Throw
+        End Try
     End Function
 End Module

@@ -67,6 +67,19 @@ Public Class ModuleMailsTests
     End Sub
 
     <Fact>
+    Public Sub AMailTheAdviserDoesNotGetIsReportedAsFailedAndTheCopyStillGoesOut()
+        SetVarValue("Steuerberater_Email", "")
+        Dim before = Directory.GetFiles(Outbox)
+
+        Assert.False(EmailSenden("KEY42", "umsatz.txt", Path.GetTempFileName()))
+        Assert.False(EmailSendenStartbeleg("Startbeleg", "QR1"))
+        Assert.False(EmailSendenMonatsbeleg("Monatsbeleg", "QR2"))
+        Assert.False(EmailSendenEinladungBerichte("Einladung", "M42"))
+
+        Assert.Equal(4, Directory.GetFiles(Outbox).Except(before).Count())
+    End Sub
+
+    <Fact>
     Public Sub AnInvalidCertificateNumberThrowsBeforeAnyMail()
         SetVarValue("REG_KASSE_ZERTIFIKAT", "12AB")
         Dim before = Directory.GetFiles(Outbox)
@@ -98,6 +111,8 @@ Public Class ModuleMailsTests
         Dim zip = Path.GetTempFileName()
         Dim data = Enumerable.Range(0, 70000).Select(Function(i) CByte(i Mod 251)).ToArray()
         File.WriteAllBytes(zip, data)
+        SetVarValue("Steuerberater_FTP_User", "intrasell")
+        SetVarValue("Steuerberater_FTP_Password", "intrasell")
 
         Assert.True(DatenSenden(zip, "export-test.zip"))
 
