@@ -190,25 +190,25 @@ Module ModuleMails
     ''' Creates a new client for every call, so each mail opens its own channel, and closes it.
     ''' </summary>
     Public Function SendSync(ByVal nachricht As ServiceSMS.KundenNotifizierung) As Boolean
-        Dim test As New ServiceSMS.ServiceSMSClient
+        Dim client As New ServiceSMS.ServiceSMSClient
         ' A BasicHttpBinding left at security mode None rejects an https address. Switching to
         ' Transport must happen before the first call opens the channel.
-        Dim basicBinding = TryCast(test.Endpoint.Binding, System.ServiceModel.BasicHttpBinding)
+        Dim basicBinding = TryCast(client.Endpoint.Binding, System.ServiceModel.BasicHttpBinding)
         If basicBinding IsNot Nothing AndAlso basicBinding.Security.Mode = System.ServiceModel.BasicHttpSecurityMode.None Then
             basicBinding.Security.Mode = System.ServiceModel.BasicHttpSecurityMode.Transport
         End If
         ' Overrides whatever address the configuration holds.
-        test.Endpoint.Address = New System.ServiceModel.EndpointAddress(VarValue_Default("ServiceSMS_URL", "https://www.vendor.example/ServiceSMS/ServiceSMS.svc"))
+        client.Endpoint.Address = New System.ServiceModel.EndpointAddress(VarValue_Default("ServiceSMS_URL", "https://www.vendor.example/ServiceSMS/ServiceSMS.svc"))
         ' The service receives its API key in DebugText. When SMS_API_KEY is unset, the
         ' default text is sent in its place.
         nachricht.DebugText = VarValue_Default("SMS_API_KEY", "Sie brauchen einen SMS Key. Anfrage: info@vendor.example")
         ' Exceptions from the service call propagate to the caller, after the channel is aborted.
         Try
-            Dim ret = test.Send(nachricht)
-            test.Close()
+            Dim ret = client.Send(nachricht)
+            client.Close()
             Return ret.SendEmailOK
         Catch
-            test.Abort()
+            client.Abort()
             Throw
         End Try
     End Function
