@@ -1,6 +1,6 @@
 ''' <summary>
-''' The jobs of ModuleMails against the stand-ins that .ci/setup starts: ServiceSMS writes each
-''' mail to Outbox, the FTP server keeps its files under FtpRoot.
+''' The functions of ModuleMails against the stand-ins that .ci/setup starts: ServiceSMS writes
+''' each mail to Outbox, the FTP server keeps its files under FtpRoot.
 ''' </summary>
 Public Class ModuleMailsTests
 
@@ -18,8 +18,8 @@ Public Class ModuleMailsTests
     End Sub
 
     ''' <summary>
-    ''' Runs a mail job, which must return True, and checks that it sent two mails: to the tax
-    ''' adviser, then the same copy to the firm. Returns the first.
+    ''' Runs a mail function, which must return True, and checks that it sent two mails: to the
+    ''' tax adviser, then the same copy to the firm. Returns the first.
     ''' </summary>
     Private Shared Function MailOf(send As Func(Of Boolean)) As String
         Dim before = Directory.GetFiles(Outbox)
