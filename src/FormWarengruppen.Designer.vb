@@ -25,7 +25,7 @@ Partial Class FormWarengruppen
         Me.components = New System.ComponentModel.Container()
         Me.dgvWarengruppen = New System.Windows.Forms.DataGridView()
         Me.ButtonSpeichern = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.ButtonAbbrechen = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.GrartikelkategorienBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.DsWarengruppen = New IntraSell_Steuerberater.dsWarengruppen()
@@ -78,15 +78,15 @@ Partial Class FormWarengruppen
         Me.ButtonSpeichern.Text = "&Speichern"
         Me.ButtonSpeichern.UseVisualStyleBackColor = True
         '
-        'Button1
+        'ButtonAbbrechen
         '
-        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button1.Location = New System.Drawing.Point(428, 580)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(120, 39)
-        Me.Button1.TabIndex = 2
-        Me.Button1.Text = "&Abbrechen"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.ButtonAbbrechen.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ButtonAbbrechen.Location = New System.Drawing.Point(428, 580)
+        Me.ButtonAbbrechen.Name = "ButtonAbbrechen"
+        Me.ButtonAbbrechen.Size = New System.Drawing.Size(120, 39)
+        Me.ButtonAbbrechen.TabIndex = 2
+        Me.ButtonAbbrechen.Text = "&Abbrechen"
+        Me.ButtonAbbrechen.UseVisualStyleBackColor = True
         '
         'Label1
         '
@@ -239,7 +239,7 @@ Partial Class FormWarengruppen
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.dgvZuordnung)
         Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.ButtonAbbrechen)
         Me.Controls.Add(Me.ButtonSpeichern)
         Me.Controls.Add(Me.dgvWarengruppen)
         Me.Name = "FormWarengruppen"
@@ -262,7 +262,7 @@ Partial Class FormWarengruppen
     Friend WithEvents GrartikelkategorienBindingSource As BindingSource
     Friend WithEvents Grartikel_kategorienTableAdapter As dsWarengruppenTableAdapters.grartikel_kategorienTableAdapter
     Friend WithEvents ButtonSpeichern As Button
-    Friend WithEvents Button1 As Button
+    Friend WithEvents ButtonAbbrechen As Button
     Friend WithEvents Label1 As Label
     Friend WithEvents dgvZuordnung As DataGridView
     Friend WithEvents ImpexdatevkontenzuordnungBindingSource As BindingSource

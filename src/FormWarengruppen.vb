@@ -87,7 +87,7 @@ Public Class FormWarengruppen
         End Try
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub ButtonAbbrechen_Click(sender As Object, e As EventArgs) Handles ButtonAbbrechen.Click
         Me.Close()
 
     End Sub
