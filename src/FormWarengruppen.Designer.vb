@@ -37,9 +37,9 @@ Partial Class FormWarengruppen
         Me.Impex_datev_konten_zuordnungTableAdapter = New IntraSell_Steuerberater.dsWarengruppenTableAdapters.impex_datev_konten_zuordnungTableAdapter()
         Me.IDDataGridViewTextBoxColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ArtKatNr = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.ArtKatNrDataGridViewTextBoxColumn = New System.Windows.Forms.DataGridViewComboBoxColumn()
+        Me.ArtKatNrDataGridViewComboBoxColumn = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.KTODataGridViewTextBoxColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn = New System.Windows.Forms.DataGridViewComboBoxColumn()
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.IDDataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -61,7 +61,7 @@ Partial Class FormWarengruppen
         Me.dgvWarengruppen.AllowUserToAddRows = False
         Me.dgvWarengruppen.AutoGenerateColumns = False
         Me.dgvWarengruppen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgvWarengruppen.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IDDataGridViewTextBoxColumn, Me.ArtKatNr, Me.ArtKatNrDataGridViewTextBoxColumn, Me.KTODataGridViewTextBoxColumn, Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn})
+        Me.dgvWarengruppen.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IDDataGridViewTextBoxColumn, Me.ArtKatNr, Me.ArtKatNrDataGridViewComboBoxColumn, Me.KTODataGridViewTextBoxColumn, Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn})
         Me.dgvWarengruppen.DataSource = Me.ImpexdatevkontenBindingSource
         Me.dgvWarengruppen.Location = New System.Drawing.Point(12, 43)
         Me.dgvWarengruppen.Name = "dgvWarengruppen"
@@ -156,16 +156,16 @@ Partial Class FormWarengruppen
         Me.ArtKatNr.HeaderText = "ArtKatNr"
         Me.ArtKatNr.Name = "ArtKatNr"
         '
-        'ArtKatNrDataGridViewTextBoxColumn
+        'ArtKatNrDataGridViewComboBoxColumn
         '
-        Me.ArtKatNrDataGridViewTextBoxColumn.DataPropertyName = "ArtKatNr"
-        Me.ArtKatNrDataGridViewTextBoxColumn.DataSource = Me.GrartikelkategorienBindingSource
-        Me.ArtKatNrDataGridViewTextBoxColumn.DisplayMember = "Name"
-        Me.ArtKatNrDataGridViewTextBoxColumn.HeaderText = "Kategorie / Warengruppe"
-        Me.ArtKatNrDataGridViewTextBoxColumn.Name = "ArtKatNrDataGridViewTextBoxColumn"
-        Me.ArtKatNrDataGridViewTextBoxColumn.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.ArtKatNrDataGridViewTextBoxColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
-        Me.ArtKatNrDataGridViewTextBoxColumn.ValueMember = "ArtKatNr"
+        Me.ArtKatNrDataGridViewComboBoxColumn.DataPropertyName = "ArtKatNr"
+        Me.ArtKatNrDataGridViewComboBoxColumn.DataSource = Me.GrartikelkategorienBindingSource
+        Me.ArtKatNrDataGridViewComboBoxColumn.DisplayMember = "Name"
+        Me.ArtKatNrDataGridViewComboBoxColumn.HeaderText = "Kategorie / Warengruppe"
+        Me.ArtKatNrDataGridViewComboBoxColumn.Name = "ArtKatNrDataGridViewComboBoxColumn"
+        Me.ArtKatNrDataGridViewComboBoxColumn.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.ArtKatNrDataGridViewComboBoxColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        Me.ArtKatNrDataGridViewComboBoxColumn.ValueMember = "ArtKatNr"
         '
         'KTODataGridViewTextBoxColumn
         '
@@ -173,17 +173,17 @@ Partial Class FormWarengruppen
         Me.KTODataGridViewTextBoxColumn.HeaderText = "Konto"
         Me.KTODataGridViewTextBoxColumn.Name = "KTODataGridViewTextBoxColumn"
         '
-        'KTOBEZEICHNUNGDataGridViewTextBoxColumn
+        'KTOBEZEICHNUNGDataGridViewComboBoxColumn
         '
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn.DataPropertyName = "KTO_BEZEICHNUNG"
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn.DisplayStyle = System.Windows.Forms.DataGridViewComboBoxDisplayStyle.ComboBox
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn.DisplayStyleForCurrentCellOnly = True
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn.HeaderText = "Konto Bezeichnung"
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn.Items.AddRange(New Object() {"Speisen", "Alkoholfreie Getränke", "Alkoholosche Getränke"})
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn.Name = "KTOBEZEICHNUNGDataGridViewTextBoxColumn"
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.KTOBEZEICHNUNGDataGridViewTextBoxColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn.DataPropertyName = "KTO_BEZEICHNUNG"
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn.DisplayStyle = System.Windows.Forms.DataGridViewComboBoxDisplayStyle.ComboBox
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn.DisplayStyleForCurrentCellOnly = True
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn.HeaderText = "Konto Bezeichnung"
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn.Items.AddRange(New Object() {"Speisen", "Alkoholfreie Getränke", "Alkoholosche Getränke"})
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn.Name = "KTOBEZEICHNUNGDataGridViewComboBoxColumn"
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.KTOBEZEICHNUNGDataGridViewComboBoxColumn.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
         '
         'Label2
         '
@@ -269,9 +269,9 @@ Partial Class FormWarengruppen
     Friend WithEvents Impex_datev_konten_zuordnungTableAdapter As dsWarengruppenTableAdapters.impex_datev_konten_zuordnungTableAdapter
     Friend WithEvents IDDataGridViewTextBoxColumn As DataGridViewTextBoxColumn
     Friend WithEvents ArtKatNr As DataGridViewTextBoxColumn
-    Friend WithEvents ArtKatNrDataGridViewTextBoxColumn As DataGridViewComboBoxColumn
+    Friend WithEvents ArtKatNrDataGridViewComboBoxColumn As DataGridViewComboBoxColumn
     Friend WithEvents KTODataGridViewTextBoxColumn As DataGridViewTextBoxColumn
-    Friend WithEvents KTOBEZEICHNUNGDataGridViewTextBoxColumn As DataGridViewComboBoxColumn
+    Friend WithEvents KTOBEZEICHNUNGDataGridViewComboBoxColumn As DataGridViewComboBoxColumn
     Friend WithEvents Label2 As Label
     Friend WithEvents Label3 As Label
     Friend WithEvents IDDataGridViewTextBoxColumn1 As DataGridViewTextBoxColumn

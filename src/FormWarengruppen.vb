@@ -101,8 +101,8 @@ Public Class FormWarengruppen
                 Dim dispValue As String = dr("KTO_BEZEICHNUNG")
                 ' Saved names must be in Items, or the combo cell raises DataError when showing
                 ' them.
-                If Not KTOBEZEICHNUNGDataGridViewTextBoxColumn.Items.Contains(dispValue) Then
-                    KTOBEZEICHNUNGDataGridViewTextBoxColumn.Items.Add(dispValue)
+                If Not KTOBEZEICHNUNGDataGridViewComboBoxColumn.Items.Contains(dispValue) Then
+                    KTOBEZEICHNUNGDataGridViewComboBoxColumn.Items.Add(dispValue)
 
                 End If
             Next
@@ -113,19 +113,19 @@ Public Class FormWarengruppen
     End Sub
 
     Private Sub dgvWarengruppen_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dgvWarengruppen.CellValidating
-        If e.ColumnIndex = KTOBEZEICHNUNGDataGridViewTextBoxColumn.DisplayIndex Then
+        If e.ColumnIndex = KTOBEZEICHNUNGDataGridViewComboBoxColumn.DisplayIndex Then
             ' Since this column is our ComboBox, and we allowed it to
             ' not be limited to the list items, we should add the value
             ' entered by the user in case it is a new value.
-            If Not KTOBEZEICHNUNGDataGridViewTextBoxColumn.Items.Contains(e.FormattedValue) Then
-                KTOBEZEICHNUNGDataGridViewTextBoxColumn.Items.Add(e.FormattedValue)
+            If Not KTOBEZEICHNUNGDataGridViewComboBoxColumn.Items.Contains(e.FormattedValue) Then
+                KTOBEZEICHNUNGDataGridViewComboBoxColumn.Items.Add(e.FormattedValue)
             End If
 
         End If
     End Sub
 
     Private Sub dgvWarengruppen_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvWarengruppen.EditingControlShowing
-        If dgvWarengruppen.CurrentCellAddress.X = KTOBEZEICHNUNGDataGridViewTextBoxColumn.DisplayIndex Then
+        If dgvWarengruppen.CurrentCellAddress.X = KTOBEZEICHNUNGDataGridViewComboBoxColumn.DisplayIndex Then
             Dim cbo As ComboBox = CType(e.Control, ComboBox)
             If cbo IsNot Nothing Then
                 ' DropDown allows typing a new name instead of only picking from the list.
